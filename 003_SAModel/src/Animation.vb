@@ -166,9 +166,10 @@ Public Class Animation
         Public Scale As PositionData
         ''' <summary>
         ''' An entry holds a 4-byte pointer for each track whose flag is set, followed by a 4-byte
-        ''' frame count for each. Offsets start as if all three tracks were present and move back 4
-        ''' bytes for each absent track. With only position and rotation, the pointers sit at 0 and
-        ''' 4 and the counts at 8 and 12.
+        ''' frame count for each. Offsets start as if all three tracks were present. An absent track
+        ''' moves each later pointer back 4 bytes, and each count back 4 bytes for its pointer and 4
+        ''' more when its count came first. With only position and rotation, the pointers sit at 0
+        ''' and 4 and the counts at 8 and 12; with only position and scale, at 0 and 4 and 8 and 12.
         ''' </summary>
         Public Sub New(ByVal file() As Byte, ByVal address As UInt32, ByVal type As Helpers.FileTypes, ByVal animtype As Helpers.AnimFlags)
             Dim posnum, rotnum, scalenum As UInt32
@@ -183,15 +184,15 @@ Public Class Animation
 
             If Not isSet(animtype, AnimFlags.Position) Then
                 rotnum -= 4
-                rotfrnum -= 4
+                rotfrnum -= 8
                 scalenum -= 4
-                scalefrnum -= 4
+                scalefrnum -= 8
             End If
 
             If Not isSet(animtype, AnimFlags.Rotation) Then
                 posfrnum -= 4
                 scalenum -= 4
-                scalefrnum -= 4
+                scalefrnum -= 8
             End If
 
             If Not isSet(animtype, AnimFlags.Scale) Then
@@ -218,7 +219,7 @@ Public Class Animation
         End Sub
     End Class
     Public Sub New(ByVal file() As Byte, ByVal address As UInt32, ByVal type As Helpers.FileTypes, Optional ByVal Dreamcast As Boolean = False)
-        Model = New OBJECT(file, BitConverter.ToUInt32(file, address) - type, type, Nothing, Dreamcast)
+        Model = New [OBJECT](file, BitConverter.ToUInt32(file, address) - type, type, Nothing, Dreamcast)
         Dim FrameSize As UInt32 = 0
 
         ' Only objects without noanimate get an entry, so Models is indexed by animated objects in
