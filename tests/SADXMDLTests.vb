@@ -103,6 +103,11 @@ Public Class SADXMDLTests
         Assert.Equal(9, Forms.Form1.animframe)
         Forms.Form1.NextFrameToolStripMenuItem.PerformClick()
         Assert.Equal(0, Forms.Form1.animframe)
+        ' The child is the second animated object; its noanimate sibling has no tracks.
+        Forms.Treeview.TreeView1.SelectedNode = Forms.Form1.treenodes(1)
+        Assert.Equal({"0", "110"}, {Forms.Form3.PosAddr.Text, Forms.Form3.SclAddr.Text})
+        Forms.Treeview.TreeView1.SelectedNode = Forms.Form1.treenodes(2)
+        Assert.Equal({"0", "0"}, {Forms.Form3.PosAddr.Text, Forms.Form3.SclAddr.Text})
     End Sub
 
     <Fact>

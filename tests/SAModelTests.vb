@@ -28,7 +28,7 @@ Public Class SAModelTests
         Assert.Equal(2.0F, anim.Data(0).Scale(5).scale(0), 5)
         ' A zero pointer leaves a track out, though its flag is set.
         Assert.Null(anim.Data(1).Position)
-        Assert.Equal(272UI, anim.Data(1).Scale.Position(5).origaddress)
+        Assert.Equal(272UI, anim.Data(1).Scale.Position(0).origaddress)
         ' Only the two animated objects have an entry.
         Assert.Throws(Of IndexOutOfRangeException)(Function() anim.Data(2))
     End Sub

@@ -98,7 +98,7 @@ Friend Module TestData
     ''' Three objects: the root (at 0) with a child (at 52), whose sibling (at 104) is noanimate;
     ''' then an animation (at 156) of 10 frames with position and scale tracks: the root's position
     ''' goes from (0, 0, 0) at frame 0 to (20, 10, -10) at frame 10, and its scale from 1 to 3; the
-    ''' child has only a scale track.
+    ''' child has only a scale track, of one key at frame 0.
     ''' </summary>
     Function Hierarchy() As Byte()
         Return Pack(ObjectRecord(0, 0, {1, 2, 3}, {0, 0, 0}, {1, 1, 1}, 52, 0),
@@ -109,7 +109,7 @@ Friend Module TestData
                     0, 272, 0, 1,
                     0, 0.0F, 0.0F, 0.0F, 10, 20.0F, 10.0F, -10.0F,
                     0, 1.0F, 1.0F, 1.0F, 10, 3.0F, 3.0F, 3.0F,
-                    5, 2.0F, 2.0F, 2.0F)
+                    0, 2.0F, 2.0F, 2.0F)
     End Function
 
 End Module

@@ -218,6 +218,15 @@ Public Class Form1
     End Sub
 
     ''' <summary>
+    ''' The open animation's tracks for objects(index), or Nothing for a noanimate object: the
+    ''' animation's Data counts only the objects that are not noanimate.
+    ''' </summary>
+    Friend Function AnimData(ByVal index As Integer) As Animation.ModelData
+        If objects(index).noanimate Then Return Nothing
+        Return anim(objects.Take(index).Count(Function(o) Not o.noanimate))
+    End Function
+
+    ''' <summary>
     ''' Each object's vertices, scaled by its Scale, turned about X, then Y, then Z by its Rotation
     ''' (&amp;H10000 to a turn) and moved by its Position, then likewise by each Parent in turn; seen
     ''' from the front, X to the right and Y up, Z dropped. With an animation open, an animated
@@ -226,19 +235,16 @@ Public Class Form1
     Private Function GetPoints() As List(Of PointF())
         Dim pos(objects.Count - 1)(), scl(objects.Count - 1)() As Single
         Dim rot(objects.Count - 1)() As Integer
-        ' Animation's Data counts only the objects that are not noanimate.
-        Dim animated As Integer = 0
         For i As Integer = 0 To objects.Count - 1
             pos(i) = objects(i).Position
             rot(i) = objects(i).Rotation
             scl(i) = objects(i).Scale
             If anim Is Nothing OrElse objects(i).noanimate Then Continue For
-            With anim(animated)
+            With AnimData(i)
                 If .Position IsNot Nothing Then pos(i) = .Position(animframe).position
                 If .Rotation IsNot Nothing Then rot(i) = .Rotation(animframe).rotation
                 If .Scale IsNot Nothing Then scl(i) = .Scale(animframe).scale
             End With
-            animated += 1
         Next
         Dim result As New List(Of PointF())
         For Each obj As SAModel.[OBJECT] In objects
