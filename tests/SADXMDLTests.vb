@@ -167,6 +167,21 @@ Public Class SADXMDLTests
         Assert.Equal(expected, File.ReadAllBytes(filename))
     End Sub
 
+    <Fact>
+    Public Sub MaterialEditThroughSharedAttachIsSaved()
+        ' No textures, so that loading the material keeps its texture index. The child points at
+        ' the root's attach too, and comes last.
+        Forms.Form1.LoadTextures({})
+        Dim expected() As Byte = MaterialModel(0)
+        BitConverter.GetBytes(20).CopyTo(expected, 116 + 4)
+        Dim filename As String = Open(expected, "shared.raw", "40")
+        Assert.Equal(0, Forms.Form1.selected)
+        Forms.MatEdit.DiffuseGreen.Value = 200
+        expected(1) = 200
+        Forms.Form1.SaveFile()
+        Assert.Equal(expected, File.ReadAllBytes(filename))
+    End Sub
+
     ''' <summary>
     ''' Moves and turns the root, and gives its first material a colour and texture 2.
     ''' </summary>

@@ -43,6 +43,16 @@ Public Class SAModelTests
     End Sub
 
     <Fact>
+    Public Sub OneKeyTracksGiveTheirKeyAtOtherFrames()
+        ' Position key at frame 0 (0, 7, 0), rotation key at frame 2, in a 4-frame animation.
+        Dim file() As Byte = Pack(ObjectRecord(0, 0, {0, 0, 0}, {0, 0, 0}, {1, 1, 1}, 0, 0),
+                                  0, 60, 72, 4, 3US, 0US, 88, 104, 1, 1, 0, 0.0F, 7.0F, 0.0F, 2, &H100, &H200, &H300)
+        Dim anim As New Animation(file, 52, FileTypes.Raw)
+        Assert.Equal({0.0F, 7.0F, 0.0F}, anim.Data(0).Position(3).position)
+        Assert.Equal({&H100, &H200, &H300}, anim.Data(0).Rotation(0).rotation)
+    End Sub
+
+    <Fact>
     Public Sub Obj2njAttachUnderObjectIsRead()
         Dim file() As Byte = RawModel()
         Dim objects As List(Of SAModel.OBJECT) = New SAModel.OBJECT(file, 314, FileTypes.Raw, Nothing, False).GetObjects

@@ -84,6 +84,11 @@ Public Class Form1
         image = img
         anim = newanim
         objects = root.GetObjects
+        ' Objects whose attach pointers are the same share the first one's ATTACH, so that an
+        ' edit made through any of them shows on all and is saved.
+        For Each obj As SAModel.[OBJECT] In objects.Where(Function(o) o.Attach IsNot Nothing)
+            obj.Attach = objects.First(Function(o) o.Attach IsNot Nothing AndAlso o.Attach.origaddr = obj.Attach.origaddr).Attach
+        Next
         selected = 0
         animframe = 0
         treenodes = New List(Of TreeNode)

@@ -39,10 +39,11 @@ Public Class Animation
 
             Dim positions() As a
             ''' <summary>
-            ''' Returns the stored keyframe when one matches frame exactly. Otherwise it builds a
-            ''' new, unstored keyframe by linear interpolation. With keyframes at 0 (x=0) and 10
-            ''' (x=20), frame 4 gives 20/10*4+0 = 8. The setter only replaces a keyframe whose
-            ''' number matches and ignores any other frame.
+            ''' Returns the stored keyframe when one matches frame exactly, or when the nearest
+            ''' earlier and later keyframes are the same one. Otherwise it builds a new, unstored
+            ''' keyframe by linear interpolation. With keyframes at 0 (x=0) and 10 (x=20), frame 4
+            ''' gives 20/10*4+0 = 8. The setter only replaces a keyframe whose number matches and
+            ''' ignores any other frame.
             ''' </summary>
             Default Public Property Position(ByVal frame As Integer) As a
                 Get
@@ -50,7 +51,8 @@ Public Class Animation
                         If positions(i).framenum = frame Then Return positions(i)
                     Next
                     ' If no keyframe lies before frame, last stays at index 0. If none lies after
-                    ' it, nextf stays at index 0.
+                    ' it, nextf stays at index 0. Where that leaves both at one keyframe (a track of
+                    ' one key, or a frame before the first key), that keyframe is returned.
                     Dim last As Integer
                     ' This scan finds the nearest earlier keyframe only when keyframes are stored
                     ' in ascending frame order.
@@ -63,6 +65,7 @@ Public Class Animation
                     For i = positions.Length - 1 To 0 Step -1
                         If positions(i).framenum > frame Then nextf = i
                     Next
+                    If last = nextf Then Return positions(last)
                     Dim newpos As New a
                     newpos.framenum = frame
                     newpos.position(0) = (positions(nextf).position(0) - positions(last).position(0)) / (positions(nextf).framenum - positions(last).framenum) * (frame - positions(last).framenum) + positions(last).position(0)
@@ -136,6 +139,8 @@ Public Class Animation
                     For i = rotations.Length - 1 To 0 Step -1
                         If rotations(i).framenum > frame Then nextf = i
                     Next
+                    ' As in PositionData, one keyframe on both sides is returned as it is.
+                    If last = nextf Then Return rotations(last)
                     Dim newrot As New b
                     newrot.framenum = frame
                     ' The Integer difference divided with / is a Double, and CInt rounds it back.
