@@ -26,16 +26,16 @@ Public Class SADXMDLTests
 
     <Fact>
     Public Sub OpeningRawModelFillsTreeToolWindowsAndView()
-        Dim filename As String = Open(RawModel, "model.nj", "13A")
+        Dim filename As String = Open(RawModel, "model.nj", "146")
         Assert.Same(Forms.Form1, Forms.MatEdit.Owner)
         Assert.True(Forms.Form3.Visible)
         With Forms.Form1
             Assert.True(.levelloaded)
-            Assert.Equal({&H13AUI, &H16EUI}, .objects.Select(Function(o) o.origaddr))
+            Assert.Equal({&H146UI, &H17AUI}, .objects.Select(Function(o) o.origaddr))
             Assert.Same(.treenodes(0), Forms.Treeview.TreeView1.Nodes.Cast(Of Object).Single)
             Assert.Same(.treenodes(1), .treenodes(0).Nodes(0))
         End With
-        Assert.Equal({"13A", "10E", "5", "96", "D2", "2", "5E", "2", "0"},
+        Assert.Equal({"146", "11A", "5", "A2", "DE", "2", "6A", "2", "0"},
                      {Forms.Form3.SEGAddr.Text, Forms.Form3.ATTACHAddr.Text, Forms.Form3.VertCount.Text, Forms.Form3.VertAddr.Text, Forms.Form3.NormalAddr.Text,
                       Forms.Form3.MeshCount.Text, Forms.Form3.MeshAddr.Text, Forms.Form3.MatCount.Text, Forms.Form3.AnimAddr.Text})
         Assert.Equal("2", Forms.SEGEdit.YPosition.Text)
@@ -69,10 +69,10 @@ Public Class SADXMDLTests
 
     <Fact>
     Public Sub SelectingNodeAndEditingInSEGEdit()
-        Open(RawModel, "model.nj", "13A")
+        Open(RawModel, "model.nj", "146")
         Forms.Treeview.TreeView1.SelectedNode = Forms.Form1.treenodes(1)
         Assert.Equal(1, Forms.Form1.selected)
-        Assert.Equal({"16E", "1", "0"}, {Forms.Form3.SEGAddr.Text, Forms.Form3.ModelIndex.Text, Forms.Form3.VertCount.Text})
+        Assert.Equal({"17A", "1", "0"}, {Forms.Form3.SEGAddr.Text, Forms.Form3.ModelIndex.Text, Forms.Form3.VertCount.Text})
         Assert.Equal({"3", "4000"}, {Forms.SEGEdit.XPosition.Text, Forms.SEGEdit.YRotation.Text})
 
         Dim obj As SAModel.OBJECT = Forms.Form1.objects(1)
@@ -86,6 +86,10 @@ Public Class SADXMDLTests
         Forms.SEGEdit.XScale.Text = "2"
         Assert.Equal("2", Forms.SEGEdit.ZScale.Text)
         Assert.Equal({2.0F, 2.0F, 2.0F}, obj.Scale)
+        ' Selecting a part with the box checked keeps its own Y and Z scale.
+        Forms.Form1.objects(0).Scale(2) = 5
+        Forms.Treeview.TreeView1.SelectedNode = Forms.Form1.treenodes(0)
+        Assert.Equal({1.0F, 1.0F, 5.0F}, Forms.Form1.objects(0).Scale)
         Forms.SEGEdit.CheckBox1.Checked = False
     End Sub
 
@@ -117,7 +121,7 @@ Public Class SADXMDLTests
             a.Save(Path.Combine(folder, "a.png"), Imaging.ImageFormat.Png)
             b.Save(Path.Combine(folder, "b.bmp"), Imaging.ImageFormat.Bmp)
         End Using
-        Open(RawModel, "model.nj", "13A")
+        Open(RawModel, "model.nj", "146")
         Forms.Form1.LoadTextures({Path.Combine(folder, "a.png"), Path.Combine(folder, "b.bmp")})
         Assert.Equal({"a", "b"}, Forms.MatEdit.ListView1.Items.Cast(Of Windows.Forms.ListViewItem).Select(Function(i) i.Text))
         Assert.Equal(2, Forms.MatEdit.ImageList1.Images.Count)
@@ -142,15 +146,22 @@ Public Class SADXMDLTests
         material(1).TexID = 5
         Forms.MatEdit.MatID.SelectedIndex = 1
         Assert.Equal(1, Forms.MatEdit.TexID.Value)
+
+        ' With a part without an attach selected, the material controls change nothing.
+        Forms.Treeview.TreeView1.SelectedNode = Forms.Form1.treenodes(1)
+        Forms.MatEdit.TexID.Value = 0
+        Assert.Equal("a", Forms.MatEdit.TexName.Text)
+        Forms.MatEdit.DiffuseRed.Value = 1
+        GetType(Windows.Forms.Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.MatEdit.DiffuseColor, {EventArgs.Empty})
     End Sub
 
     <Fact>
     Public Sub SaveWritesEditsBackIntoRawAndPEFiles()
         Dim expected() As Byte = RawModel()
-        Dim filename As String = Open(expected, "model.nj", "13A")
+        Dim filename As String = Open(expected, "model.nj", "146")
         Edit()
-        BitConverter.GetBytes(9.0F).CopyTo(expected, &H13A + 8)
-        BitConverter.GetBytes(&H100).CopyTo(expected, &H13A + 24)
+        BitConverter.GetBytes(9.0F).CopyTo(expected, &H146 + 8)
+        BitConverter.GetBytes(&H100).CopyTo(expected, &H146 + 24)
         BitConverter.GetBytes(&H11223344).CopyTo(expected, 0)
         expected(12) = 2
         Forms.Form1.SaveFile()

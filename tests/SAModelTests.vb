@@ -55,13 +55,13 @@ Public Class SAModelTests
     <Fact>
     Public Sub Obj2njAttachUnderObjectIsRead()
         Dim file() As Byte = RawModel()
-        Dim objects As List(Of SAModel.OBJECT) = New SAModel.OBJECT(file, 314, FileTypes.Raw, Nothing, False).GetObjects
+        Dim objects As List(Of SAModel.OBJECT) = New SAModel.OBJECT(file, 326, FileTypes.Raw, Nothing, False).GetObjects
         Assert.Equal(2, objects.Count)
         Assert.Null(objects(1).Attach)
         Dim attach As ATTACH = objects(0).Attach
-        Assert.Equal(270UI, attach.origaddr)
+        Assert.Equal(282UI, attach.origaddr)
         Assert.Equal(5, attach.VertexTotal)
-        Assert.Equal(210UI, attach.Normal.origaddr)
+        Assert.Equal(222UI, attach.Normal.origaddr)
         Assert.Equal(4.0F, attach.Vertex(4).Z)
         ' The materials are at 0, where the stored pointer is zero.
         Assert.Equal(2, attach.MaterialTotal)
@@ -72,7 +72,7 @@ Public Class SAModelTests
         Assert.Equal({0US, 1US, 2US, 3US}, attach.Mesh(0).Poly.Strips(0).f)
         Assert.Equal(1, attach.Mesh(1).MatID)
         ' One UV a poly index.
-        Assert.Equal(4, attach.Mesh(0).UV.Count)
+        Assert.Equal(7, attach.Mesh(0).UV.Count)
         Assert.Equal(3, attach.Mesh(1).UV.Count)
         Assert.Equal(0, attach.Mesh(1).VColor.Count)
     End Sub

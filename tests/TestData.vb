@@ -45,7 +45,8 @@ Friend Module TestData
         File.WriteAllLines(Path.Combine(folder, "t.mtl"), {"# colours", "newmtl red", "Kd 1 0.5 0", "Ks 0 0 1", "newmtl blue", "Kd 0 0 1"})
         File.WriteAllLines(Path.Combine(folder, "t.obj"), {"mtllib t.mtl", "# a comment",
             "v 0 0 0", "v 2 0 0", "v 2 2 0", "v 0 2 0", "v 2 2 4", "vt 0 0", "vt 1 1", "vn 0 0 1",
-            "usemtl red", "f 1/1/1 2/2/1 3/1/1", "f 2/1/1 3/2/1 4/1/1 # continues the strip",
+            "usemtl red", "f 1/1/1 2/2/1 3/1/1", "f 2/2/1 3/1/1 4/2/1 # continues the strip",
+            "f 3/2/1 4/1/1 -1/1/1 # other UVs at the strip's last two corners",
             "usemtl blue", "f 3/1/1 4/1/1 -1/2/1"})
         Return Path.Combine(folder, "t.obj")
     End Function
@@ -58,7 +59,7 @@ Friend Module TestData
     End Function
 
     ''' <summary>
-    ''' obj2nj's attach of WriteObj, then a root OBJECT (at 314) holding it and its child (at 366),
+    ''' obj2nj's attach of WriteObj, then a root OBJECT (at 326) holding it and its child (at 378),
     ''' turned a quarter turn about Y, with none.
     ''' </summary>
     Function RawModel() As Byte()

@@ -43,6 +43,7 @@ Public Module Module1
         Dim i As Integer
         Dim cVER As VERTEX
         Dim cNRM As VERTEX
+        Dim NoUV As New UV(0, 0)
 
         For Each Line In objtext
             ' Text after # is dropped before the line is split into tokens.
@@ -121,12 +122,14 @@ Public Module Module1
                     ' are dropped.
                     For i = 1 To 3
                         ' File indices are 1-based, and negative ones count back from the end. For
-                        ' example, -1 becomes -2 and GetItemNeg maps it to the last item. Every
-                        ' corner must be in v/vt/vn form.
-                        cVER = GetItemNeg(Vertexes, SplitLine(i).Split("/")(0) - 1)
-                        cNRM = GetItemNeg(Normals, SplitLine(i).Split("/")(2) - 1)
+                        ' example, -1 becomes -2 and GetItemNeg maps it to the last item. A corner
+                        ' may be v, v/vt, v//vn or v/vt/vn: the two slashes added leave a missing
+                        ' part empty, and a corner without one gets a zero normal or NoUV.
+                        Dim Corner As String() = (SplitLine(i) & "//").Split("/")
+                        cVER = GetItemNeg(Vertexes, Corner(0) - 1)
+                        cNRM = If(Corner(2) = "", New VERTEX(0, 0, 0), GetItemNeg(Normals, Corner(2) - 1))
                         ' UVs are stored once per face corner, not per shared vertex.
-                        AttachStuff.Mesh.Item(AttachStuff.Mesh.Count - 1).UV.Add(GetItemNeg(UVs, SplitLine(i).Split("/")(1) - 1))
+                        AttachStuff.Mesh.Item(AttachStuff.Mesh.Count - 1).UV.Add(If(Corner(1) = "", NoUV, GetItemNeg(UVs, Corner(1) - 1)))
 
                         ' A position is reused only when its normal also matches. The same
                         ' position with a different normal gets a new index, which keeps Vertex
@@ -158,29 +161,40 @@ Public Module Module1
         Dim m As MESH
         Dim TriStrip As List(Of UInt16)
         Dim Face2 As UInt16()
+        Dim FaceUV As List(Of UV)
+        Dim k As Integer
 
+        ' A usemtl line with no f lines after it leaves a mesh with no faces, which is dropped.
+        AttachStuff.Mesh.RemoveAll(Function(x) x.Poly.Count = 0)
         For Each m In AttachStuff.Mesh
             TriStrip = New List(Of UInt16)
-            ' A mesh with no faces, such as a usemtl line with no f lines after it, makes Poly(0)
-            ' throw here.
+            ' FaceUV holds three UVs a face left in Poly, and m.UV then gets one UV a strip index.
+            FaceUV = m.UV
+            m.UV = New List(Of UV)
             TriStrip.Add(m.Poly(0)(0))
             TriStrip.Add(m.Poly(0)(1))
             TriStrip.Add(m.Poly(0)(2))
+            m.UV.AddRange(FaceUV.GetRange(0, 3))
+            FaceUV.RemoveRange(0, 3)
             m.Poly.RemoveAt(0)
             While m.Poly.Count > 0
 
                 For Each Face2 In m.Poly
+                    ' A strip's length is one byte, so a full strip takes no face.
+                    If TriStrip.Count = 255 Then
+                        Exit For
+                    End If
                     ' A face extends the strip only when its first two indices equal the strip's
-                    ' last two, in that order.
-                    If (Face2(0) = TriStrip(TriStrip.Count - 2)) And (Face2(1) = TriStrip(TriStrip.Count - 1)) Then
+                    ' last two, in that order, with the same vt at those two corners.
+                    k = m.Poly.IndexOf(Face2) * 3
+                    If (Face2(0) = TriStrip(TriStrip.Count - 2)) And (Face2(1) = TriStrip(TriStrip.Count - 1)) And (FaceUV(k) Is m.UV(m.UV.Count - 2)) And (FaceUV(k + 1) Is m.UV(m.UV.Count - 1)) Then
                         TriStrip.Add(Face2(2))
+                        m.UV.Add(FaceUV(k + 2))
+                        FaceUV.RemoveRange(k, 3)
                         m.Poly.Remove(Face2)
                         ' Jumping out restarts the For Each over the changed list. Continuing to
                         ' enumerate after Remove would throw.
                         GoTo NextPoly
-                    End If
-                    If TriStrip.Count = 255 Then
-                        Exit For
                     End If
                 Next
 
@@ -191,6 +205,8 @@ Public Module Module1
                 TriStrip.Add(m.Poly(0)(0))
                 TriStrip.Add(m.Poly(0)(1))
                 TriStrip.Add(m.Poly(0)(2))
+                m.UV.AddRange(FaceUV.GetRange(0, 3))
+                FaceUV.RemoveRange(0, 3)
                 m.Poly.RemoveAt(0)
 
 NextPoly:

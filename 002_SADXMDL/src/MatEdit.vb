@@ -1,6 +1,6 @@
 Public Class MatEdit
     ''' <summary>
-    ''' Starts True so the change handlers ignore events until a material has been loaded.
+    ''' True while no material is loaded, so the change handlers ignore events until one is.
     ''' </summary>
     Dim updating As Boolean = True
 
@@ -31,6 +31,7 @@ Public Class MatEdit
             End While
             ' Centres the scaled image. For example, 256x64 is drawn as 128x32 at (0, 48).
             g.DrawImage(t.image, CInt((b.Width - w) / 2), CInt((b.Height - h) / 2), w, h)
+            g.Dispose()
             ImageList1.Images.Add(b)
             ' Images and items are added in TextureBmps order, so a list index equals a texture
             ' index.
@@ -42,6 +43,7 @@ Public Class MatEdit
 
     Friend Sub UpdateData()
         MatID.Items.Clear()
+        updating = True
         ' With no attach the material list stays empty and nothing is selected.
         If Form1.objects(Form1.selected).Attach Is Nothing Then
             Exit Sub
@@ -84,7 +86,8 @@ Public Class MatEdit
 
     ''' <summary>
     ''' This handler has no updating check. Loading a material therefore also stores the shown,
-    ''' possibly clamped, index back into it and redraws.
+    ''' possibly clamped, index back into it and redraws. With no material selected it only shows
+    ''' the texture.
     ''' </summary>
     Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TexID.ValueChanged
         ' With no textures Maximum is -1, which also pulls Minimum and Value down to -1. There is
@@ -94,7 +97,7 @@ Public Class MatEdit
         End If
         TexImg.Image = Me.ImageList1.Images(CInt(TexID.Value))
         TexName.Text = Form1.TextureBmps(CInt(TexID.Value)).name
-        Form1.objects(Form1.selected).Attach.Material.Mat(MatID.SelectedIndex).TexID = CByte(TexID.Value)
+        If MatID.SelectedIndex > -1 Then Form1.objects(Form1.selected).Attach.Material.Mat(MatID.SelectedIndex).TexID = CByte(TexID.Value)
         Form1.Invalidate()
     End Sub
 
@@ -134,6 +137,7 @@ Public Class MatEdit
     End Sub
 
     Private Sub DiffuseColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiffuseColor.Click
+        If updating Then Exit Sub
         Dim d As New ColorDialog With {.AllowFullOpen = True, .AnyColor = True, .Color = Form1.objects(Form1.selected).Attach.Material.Mat(MatID.SelectedIndex).Diffuse, .FullOpen = True}
         With d
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -152,6 +156,7 @@ Public Class MatEdit
     End Sub
 
     Private Sub SpecularColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpecularColor.Click
+        If updating Then Exit Sub
         Dim d As New ColorDialog With {.AllowFullOpen = True, .AnyColor = True, .Color = Form1.objects(Form1.selected).Attach.Material.Mat(MatID.SelectedIndex).Specular, .FullOpen = True}
         With d
             If .ShowDialog = Windows.Forms.DialogResult.OK Then

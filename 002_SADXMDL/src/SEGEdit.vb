@@ -29,9 +29,12 @@ Public Class SEGEdit
         YRotation.Text = Hex(Form1.objects(Form1.selected).Rotation(1))
         ZRotation.Text = Hex(Form1.objects(Form1.selected).Rotation(2))
 
-        XScale.Text = Form1.objects(Form1.selected).Scale(0)
-        YScale.Text = Form1.objects(Form1.selected).Scale(1)
-        ZScale.Text = Form1.objects(Form1.selected).Scale(2)
+        ' With uniform scaling checked, XScale's handler copies X into Y and Z, so the scale is
+        ' read before any box is set.
+        Dim scl() As Single = Form1.objects(Form1.selected).Scale.Clone
+        XScale.Text = scl(0)
+        YScale.Text = scl(1)
+        ZScale.Text = scl(2)
         MatEdit.UpdateData()
     End Sub
     Private Sub XPosition_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles XPosition.TextChanged
