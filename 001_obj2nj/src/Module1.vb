@@ -179,6 +179,8 @@ Public Module Module1
             m.Poly.RemoveAt(0)
             While m.Poly.Count > 0
 
+                ' k counts three UVs for each face before Face2.
+                k = 0
                 For Each Face2 In m.Poly
                     ' A strip's length is one byte, so a full strip takes no face.
                     If TriStrip.Count = 255 Then
@@ -186,7 +188,6 @@ Public Module Module1
                     End If
                     ' A face extends the strip only when its first two indices equal the strip's
                     ' last two, in that order, with the same vt at those two corners.
-                    k = m.Poly.IndexOf(Face2) * 3
                     If (Face2(0) = TriStrip(TriStrip.Count - 2)) And (Face2(1) = TriStrip(TriStrip.Count - 1)) And (FaceUV(k) Is m.UV(m.UV.Count - 2)) And (FaceUV(k + 1) Is m.UV(m.UV.Count - 1)) Then
                         TriStrip.Add(Face2(2))
                         m.UV.Add(FaceUV(k + 2))
@@ -196,6 +197,7 @@ Public Module Module1
                         ' enumerate after Remove would throw.
                         GoTo NextPoly
                     End If
+                    k += 3
                 Next
 
                 m.Strips.Add(TriStrip)
