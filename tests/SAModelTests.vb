@@ -69,7 +69,7 @@ Public Class SAModelTests
         Assert.Equal(&HFF, attach.Material(1).Diffuse.ToArgb)
         Assert.Equal(2, attach.MeshTotal)
         Assert.Equal(PolyTypes.Strips, attach.Mesh(0).Poly.type)
-        Assert.Equal({0US, 1US, 2US, 3US}, attach.Mesh(0).Poly.Strips(0).f)
+        Assert.Equal({0US, 1US, 2US, 3US}, attach.Mesh(0).Poly.Strips(0).Indices)
         Assert.Equal(1, attach.Mesh(1).MatID)
         ' One UV a poly index.
         Assert.Equal(7, attach.Mesh(0).UV.Count)
@@ -95,12 +95,12 @@ Public Class SAModelTests
         With attach.Mesh(0)
             Assert.Equal(1, .MatID)
             Assert.Equal(2, .Poly.Strips.Count)
-            Assert.Equal({1US, 2US, 3US, 0US}, .Poly.Strips(1).f)
+            Assert.Equal({1US, 2US, 3US, 0US}, .Poly.Strips(1).Indices)
             Assert.Equal(0, .UV.Count)
         End With
         With attach.Mesh(1)
             Assert.Equal(PolyTypes.Triangles, .Poly.type)
-            Assert.Equal({1US, 2US, 3US}, .Poly.Triangles(1).h)
+            Assert.Equal({1US, 2US, 3US}, .Poly.Triangles(1).Indices)
             Assert.Equal(6, .UV.Count)
         End With
         With attach.Mesh(2)

@@ -206,14 +206,14 @@ Public Class Form1
                 With objects(i).Attach.Mesh(m)
                     Using pen As New Pen(Color.FromArgb(255, objects(i).Attach.Material(.MatID).Diffuse))
                         For Each t As POLY.Triangle In .Poly.Triangles
-                            e.Graphics.DrawPolygon(pen, {p(t.h(0)), p(t.h(1)), p(t.h(2))})
+                            e.Graphics.DrawPolygon(pen, {p(t.Indices(0)), p(t.Indices(1)), p(t.Indices(2))})
                         Next
                         For Each q As POLY.Quad In .Poly.Quads
-                            e.Graphics.DrawPolygon(pen, {p(q.g(0)), p(q.g(1)), p(q.g(2)), p(q.g(3))})
+                            e.Graphics.DrawPolygon(pen, {p(q.Indices(0)), p(q.Indices(1)), p(q.Indices(2)), p(q.Indices(3))})
                         Next
                         For Each s As POLY.Strip In .Poly.Strips
-                            For k As Integer = 2 To s.f.Count - 1
-                                e.Graphics.DrawPolygon(pen, {p(s.f(k - 2)), p(s.f(k - 1)), p(s.f(k))})
+                            For k As Integer = 2 To s.Indices.Count - 1
+                                e.Graphics.DrawPolygon(pen, {p(s.Indices(k - 2)), p(s.Indices(k - 1)), p(s.Indices(k))})
                             Next
                         Next
                     End Using

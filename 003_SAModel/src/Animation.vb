@@ -14,7 +14,7 @@ Public Class Animation
             ''' One 16-byte keyframe: an Int32 frame number, then three Singles. The scale property
             ''' returns the same array as position, so scale keyframes share this layout.
             ''' </summary>
-            Public Class a
+            Public Class Keyframe
                 Public framenum As Integer
                 Public position(2) As Single
                 Public origaddress As UInt32
@@ -37,7 +37,7 @@ Public Class Animation
                 End Sub
             End Class
 
-            Dim positions() As a
+            Dim positions() As Keyframe
             ''' <summary>
             ''' Returns the stored keyframe when one matches frame exactly, or when the nearest
             ''' earlier and later keyframes are the same one. Otherwise it builds a new, unstored
@@ -45,7 +45,7 @@ Public Class Animation
             ''' gives 20/10*4+0 = 8. The setter only replaces a keyframe whose number matches and
             ''' ignores any other frame.
             ''' </summary>
-            Default Public Property Position(ByVal frame As Integer) As a
+            Default Public Property Position(ByVal frame As Integer) As Keyframe
                 Get
                     For i = 0 To positions.Length - 1
                         If positions(i).framenum = frame Then Return positions(i)
@@ -66,14 +66,14 @@ Public Class Animation
                         If positions(i).framenum > frame Then nextf = i
                     Next
                     If last = nextf Then Return positions(last)
-                    Dim newpos As New a
+                    Dim newpos As New Keyframe
                     newpos.framenum = frame
                     newpos.position(0) = (positions(nextf).position(0) - positions(last).position(0)) / (positions(nextf).framenum - positions(last).framenum) * (frame - positions(last).framenum) + positions(last).position(0)
                     newpos.position(1) = (positions(nextf).position(1) - positions(last).position(1)) / (positions(nextf).framenum - positions(last).framenum) * (frame - positions(last).framenum) + positions(last).position(1)
                     newpos.position(2) = (positions(nextf).position(2) - positions(last).position(2)) / (positions(nextf).framenum - positions(last).framenum) * (frame - positions(last).framenum) + positions(last).position(2)
                     Return newpos
                 End Get
-                Set(value As a)
+                Set(value As Keyframe)
                     For i = 0 To positions.Length - 1
                         If positions(i).framenum = frame Then positions(i) = value
                     Next
@@ -84,11 +84,11 @@ Public Class Animation
             ''' Reads and writes the same keyframes as Position. A PositionData used as the scale
             ''' track is indexed this way.
             ''' </summary>
-            Public Property Scale(ByVal frame As Integer) As a
+            Public Property Scale(ByVal frame As Integer) As Keyframe
                 Get
                     Return Position(frame)
                 End Get
-                Set(value As a)
+                Set(value As Keyframe)
                     Position(frame) = value
                 End Set
             End Property
@@ -100,14 +100,14 @@ Public Class Animation
             Public Sub New(ByVal file() As Byte, ByVal address As UInt32, ByVal numframes As Integer)
                 ReDim positions(numframes - 1)
                 For i = 0 To numframes - 1
-                    positions(i) = New a(file, address + i * 16)
+                    positions(i) = New Keyframe(file, address + i * 16)
                 Next
                 origaddress = address
             End Sub
             Public origaddress As UInt32
         End Class
         Class RotationData
-            Public Class b
+            Public Class Keyframe
                 Public framenum As Integer
                 Public rotation(2) As Integer
                 Public origaddress As UInt32
@@ -125,8 +125,8 @@ Public Class Animation
                 End Function
             End Class
 
-            Dim rotations() As b
-            Default Public Property Rotation(ByVal frame As Integer) As b
+            Dim rotations() As Keyframe
+            Default Public Property Rotation(ByVal frame As Integer) As Keyframe
                 Get
                     For i = 0 To rotations.Length - 1
                         If rotations(i).framenum = frame Then Return rotations(i)
@@ -141,7 +141,7 @@ Public Class Animation
                     Next
                     ' As in PositionData, one keyframe on both sides is returned as it is.
                     If last = nextf Then Return rotations(last)
-                    Dim newrot As New b
+                    Dim newrot As New Keyframe
                     newrot.framenum = frame
                     ' The Integer difference divided with / is a Double, and CInt rounds it back.
                     ' From 0 to 16384 over 10 frames, frame 3 gives 4915.2, which becomes 4915.
@@ -150,7 +150,7 @@ Public Class Animation
                     newrot.rotation(2) = CInt(((rotations(nextf).rotation(2) - rotations(last).rotation(2)) / (rotations(nextf).framenum - rotations(last).framenum) * (frame - rotations(last).framenum)) + rotations(last).rotation(2))
                     Return newrot
                 End Get
-                Set(value As b)
+                Set(value As Keyframe)
                     For i = 0 To rotations.Length - 1
                         If rotations(i).framenum = frame Then rotations(i) = value
                     Next
@@ -160,7 +160,7 @@ Public Class Animation
             Public Sub New(ByVal file() As Byte, ByVal address As UInt32, ByVal numframes As Integer)
                 ReDim rotations(numframes - 1)
                 For i = 0 To numframes - 1
-                    rotations(i) = New b(file, address + i * 16)
+                    rotations(i) = New Keyframe(file, address + i * 16)
                 Next
                 origaddress = address
             End Sub

@@ -98,7 +98,7 @@ End Class
 ''' Consecutive 12-byte entries of three Singles (X, Y, Z) starting at origaddr.
 ''' </summary>
 Public Class VERTEX
-    Public Class e
+    Public Class Entry
         Public X As Single
         Public Y As Single
         Public Z As Single
@@ -110,9 +110,9 @@ Public Class VERTEX
             origaddr = address
         End Sub
     End Class
-    Dim vertices As Collection(Of e) = New Collection(Of e)
+    Dim vertices As Collection(Of Entry) = New Collection(Of Entry)
     Public origaddr As UInt32
-    Default Public ReadOnly Property Vert(ByVal index As Integer) As e
+    Default Public ReadOnly Property Vert(ByVal index As Integer) As Entry
         Get
             Return vertices(index)
         End Get
@@ -124,7 +124,7 @@ Public Class VERTEX
     End Property
     Public Sub New(ByVal file() As Byte, ByVal address As UInt32, ByVal Count As Integer)
         For i As Integer = 0 To Count - 1
-            vertices.Add(New e(file, address + i * 12))
+            vertices.Add(New Entry(file, address + i * 12))
         Next
         Me.origaddr = address
     End Sub

@@ -12,7 +12,7 @@ Public Class MATERIAL
     ''' UInt32 at 13, then single bytes at 17, 18 and 19. GetBytes writes the same offsets, so a
     ''' record read and then written back is unchanged.
     ''' </summary>
-    Public Class c
+    Public Class Entry
 
         Public Diffuse As Color
         Public Specular As Color
@@ -69,30 +69,30 @@ Public Class MATERIAL
 
     End Class
 
-    Dim materials As Collection(Of c) = New Collection(Of c)
-    Default Public Property Mat(ByVal index As Integer) As c
+    Dim materials As Collection(Of Entry) = New Collection(Of Entry)
+    Default Public Property Mat(ByVal index As Integer) As Entry
         Get
             ' An index past the end returns a fresh default record that is not stored. The setter
             ' ignores such an index.
-            If index >= materials.Count Then Return New c
+            If index >= materials.Count Then Return New Entry
             Return materials(index)
         End Get
-        Set(value As c)
+        Set(value As Entry)
             If index < materials.Count Then materials(index) = value
         End Set
     End Property
     Public ReadOnly Property Size As Integer
         Get
-            Return materials.Count * c.Size
+            Return materials.Count * Entry.Size
         End Get
     End Property
     Public Sub New(ByVal file() As Byte, ByVal address As UInt32, ByVal Count As UInteger)
-        materials = New Collection(Of c)
+        materials = New Collection(Of Entry)
         ' Count is unsigned, so Count - 1 would overflow at 0. With no materials, origaddr is left
         ' unset.
         If Count = 0 Then Exit Sub
         For i As UInteger = 0 To Count - 1
-            materials.Add(New c(file, address + i * 20))
+            materials.Add(New Entry(file, address + i * 20))
         Next
         origaddr = address
     End Sub
@@ -162,14 +162,14 @@ Public Class POLY
     Public Class Strip
         Public StripTotal As Byte
         Public StripDir As Byte
-        Public f As Collection(Of UInt16) = New Collection(Of UInt16)
+        Public Indices As Collection(Of UInt16) = New Collection(Of UInt16)
 
         Public origaddr As UInt32
 
         Public ReadOnly Property Size As Integer
             Get
                 ' Counts the indices actually read, which equals StripTotal after loading.
-                Return 2 + (f.Count * 2)
+                Return 2 + (Indices.Count * 2)
             End Get
         End Property
 
@@ -178,37 +178,37 @@ Public Class POLY
             StripDir = file(address + 1)
             ' Indices follow the 2-byte header holding StripTotal and StripDir.
             For i As Byte = 0 To StripTotal - 1
-                f.Add(BitConverter.ToUInt16(file, address + 2 + (i * 2)))
+                Indices.Add(BitConverter.ToUInt16(file, address + 2 + (i * 2)))
             Next
             origaddr = address
         End Sub
     End Class
 
     Public Class Quad
-        Public g(3) As UInt16
+        Public Indices(3) As UInt16
         Public Shared ReadOnly Property Size As Integer
             Get
                 Return 8
             End Get
         End Property
         Public Sub New(ByVal file() As Byte, ByVal address As UInt32)
-            g(0) = BitConverter.ToUInt16(file, address)
-            g(1) = BitConverter.ToUInt16(file, address + 2)
-            g(2) = BitConverter.ToUInt16(file, address + 4)
-            g(3) = BitConverter.ToUInt16(file, address + 6)
+            Indices(0) = BitConverter.ToUInt16(file, address)
+            Indices(1) = BitConverter.ToUInt16(file, address + 2)
+            Indices(2) = BitConverter.ToUInt16(file, address + 4)
+            Indices(3) = BitConverter.ToUInt16(file, address + 6)
         End Sub
     End Class
     Public Class Triangle
-        Public h(2) As UInt16
+        Public Indices(2) As UInt16
         Public Shared ReadOnly Property Size As Integer
             Get
                 Return 6
             End Get
         End Property
         Public Sub New(ByVal file() As Byte, ByVal address As UInt32)
-            h(0) = BitConverter.ToUInt16(file, address)
-            h(1) = BitConverter.ToUInt16(file, address + 2)
-            h(2) = BitConverter.ToUInt16(file, address + 4)
+            Indices(0) = BitConverter.ToUInt16(file, address)
+            Indices(1) = BitConverter.ToUInt16(file, address + 2)
+            Indices(2) = BitConverter.ToUInt16(file, address + 4)
         End Sub
     End Class
 End Class
@@ -258,7 +258,7 @@ End Class
 ''' One pair of signed 16-bit U and V values per vertex, 4 bytes each.
 ''' </summary>
 Public Class UV
-    Public Class d
+    Public Class Entry
         Public U As Int16
         Public V As Int16
         Public origaddr As UInt32
@@ -281,21 +281,21 @@ Public Class UV
             Return bytes
         End Function
     End Class
-    Dim uvs As Collection(Of d)
+    Dim uvs As Collection(Of Entry)
     Public origaddr As UInt32
-    Default Public Property UVnum(ByVal index As Integer) As d
+    Default Public Property UVnum(ByVal index As Integer) As Entry
         Get
             ' An index past the end returns a new, unstored pair of zeros.
-            If index >= uvs.Count Then Return New d
+            If index >= uvs.Count Then Return New Entry
             Return uvs(index)
         End Get
-        Set(value As d)
+        Set(value As Entry)
             If index < uvs.Count Then uvs(index) = value
         End Set
     End Property
     Public ReadOnly Property Size As Integer
         Get
-            Return uvs.Count * d.Size
+            Return uvs.Count * Entry.Size
         End Get
     End Property
     Public ReadOnly Property Count As Integer
@@ -305,9 +305,9 @@ Public Class UV
     End Property
 
     Public Sub New(ByVal file() As Byte, ByVal address As UInt32, ByVal Count As Integer)
-        uvs = New Collection(Of d)
+        uvs = New Collection(Of Entry)
         For i As Integer = 0 To Count - 1
-            uvs.Add(New d(file, address + i * 4))
+            uvs.Add(New Entry(file, address + i * 4))
         Next
         Me.origaddr = address
     End Sub
@@ -315,7 +315,7 @@ Public Class UV
     ''' Creates an empty list so that Count, Size and the indexer work without reading a file.
     ''' </summary>
     Public Sub New()
-        uvs = New Collection(Of d)
+        uvs = New Collection(Of Entry)
     End Sub
 
 End Class
