@@ -92,7 +92,7 @@ Public Class MATERIAL
         ' unset.
         If Count = 0 Then Exit Sub
         For i As UInteger = 0 To Count - 1
-            materials.Add(New Entry(file, address + i * 20))
+            materials.Add(New Entry(file, address + i * Entry.Size))
         Next
         origaddr = address
     End Sub
@@ -140,12 +140,12 @@ Public Class POLY
             Case PolyTypes.Triangles
                 For i As Integer = 0 To count - 1
                     Triangles.Add(New Triangle(file, ptraddr))
-                    ptraddr += 6
+                    ptraddr += Triangle.Size
                 Next
             Case PolyTypes.Quads
                 For i As Integer = 0 To count - 1
                     Quads.Add(New Quad(file, ptraddr))
-                    ptraddr += 8
+                    ptraddr += Quad.Size
                 Next
             ' Bad is read with the same layout as Strips.
             Case PolyTypes.Strips, PolyTypes.Bad
@@ -307,7 +307,7 @@ Public Class UV
     Public Sub New(ByVal file() As Byte, ByVal address As UInt32, ByVal Count As Integer)
         uvs = New Collection(Of Entry)
         For i As Integer = 0 To Count - 1
-            uvs.Add(New Entry(file, address + i * 4))
+            uvs.Add(New Entry(file, address + i * Entry.Size))
         Next
         Me.origaddr = address
     End Sub
