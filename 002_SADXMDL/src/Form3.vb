@@ -66,11 +66,11 @@ Public Class Form3
         End With
     End Sub
 
-    Private Sub SETForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Form3_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Me.Opacity = 1
     End Sub
 
-    Private Sub SETForm_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
+    Private Sub Form3_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
         Me.Opacity = 0.5
     End Sub
 End Class

@@ -57,7 +57,7 @@ Public Class MatEdit
         End If
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MatID.SelectedIndexChanged
+    Private Sub MatID_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MatID.SelectedIndexChanged
         If MatID.SelectedIndex = -1 Then
             Exit Sub
         End If
@@ -89,7 +89,7 @@ Public Class MatEdit
     ''' possibly clamped, index back into it and redraws. With no material selected it only shows
     ''' the texture.
     ''' </summary>
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TexID.ValueChanged
+    Private Sub TexID_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TexID.ValueChanged
         ' With no textures Maximum is -1, which also pulls Minimum and Value down to -1. There is
         ' then no thumbnail or name to show.
         If TexID.Value = -1 Then
@@ -101,7 +101,7 @@ Public Class MatEdit
         Form1.Invalidate()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Spheremap.CheckedChanged
+    Private Sub Spheremap_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Spheremap.CheckedChanged
         If updating Then Exit Sub
         If (Spheremap.Checked) Then
             Form1.objects(Form1.selected).Attach.Material.Mat(MatID.SelectedIndex).UVClamp = CByte(Form1.objects(Form1.selected).Attach.Material.Mat(MatID.SelectedIndex).UVClamp Or 64)
@@ -173,11 +173,11 @@ Public Class MatEdit
         End With
     End Sub
 
-    Private Sub SETForm_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub MatEdit_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Me.Opacity = 1
     End Sub
 
-    Private Sub SETForm_Deactivate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
+    Private Sub MatEdit_Deactivate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         ' The window goes half transparent while another window has focus.
         Me.Opacity = 0.5
     End Sub

@@ -9,10 +9,7 @@ Public Class SEGEdit
         ' empty text fails.
         Return Integer.TryParse(value, Globalization.NumberStyles.HexNumber, Nothing, Nothing)
     End Function
-    ''' <summary>
-    ''' Handles MyBase.Load binds this handler, whatever the method is called.
-    ''' </summary>
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SEGEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         UpdateControls()
     End Sub
     Friend Sub UpdateControls()
@@ -258,10 +255,10 @@ Public Class SEGEdit
         YScale.Enabled = Not CheckBox1.Checked
         ZScale.Enabled = Not CheckBox1.Checked
     End Sub
-    Private Sub SETForm_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub SEGEdit_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
         Me.Opacity = 1
     End Sub
-    Private Sub SETForm_Deactivate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Deactivate
+    Private Sub SEGEdit_Deactivate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Deactivate
         ' The window turns half transparent when it loses focus, so the view behind it stays
         ' visible.
         Me.Opacity = 0.5
