@@ -5,16 +5,13 @@ Public Module Module1
     Public Sub Main()
         Dim Args As String() = Environment.GetCommandLineArgs()
         Dim NJBytes As Byte()
-        Dim filename As String
-        Dim OutName As String
         Console.Write("File: ")
         Try
             If Args.Length > 1 Then
                 Console.WriteLine(Args(1))
                 NJBytes = obj2nj(Args(1))
             Else
-                filename = Console.ReadLine
-                NJBytes = obj2nj(filename)
+                NJBytes = obj2nj(Console.ReadLine)
             End If
 
             Console.Write("Save to: ")
@@ -22,8 +19,7 @@ Public Module Module1
                 Console.WriteLine(Args(2))
                 File.WriteAllBytes(Args(2), NJBytes)
             Else
-                OutName = Console.ReadLine
-                File.WriteAllBytes(OutName, NJBytes)
+                File.WriteAllBytes(Console.ReadLine, NJBytes)
             End If
         Catch e As FileNotFoundException
             Console.WriteLine("Could not find file """ & e.FileName & """!")
@@ -38,8 +34,8 @@ Public Module Module1
         Dim Normals As New List(Of VERTEX)
         Dim Line As String
         Dim SplitLine As String()
-        Dim SplitSplitLine As String()
-        Dim SplitLine2 As String
+        Dim SplitMtlLine As String()
+        Dim MtlLine As String
         Dim i As Integer
         Dim cVER As VERTEX
         Dim cNRM As VERTEX
@@ -58,18 +54,18 @@ Public Module Module1
                     ' The material library is looked up relative to the model file's folder.
                     Dim mtllines As String() = File.ReadAllLines(Path.Combine(Path.GetDirectoryName(objfile), SplitLine(1)))
                     Dim newMATE As MATERIAL
-                    For Each SplitLine2 In mtllines
-                        SplitSplitLine = SplitLine2.Split("#")
-                        SplitLine2 = SplitSplitLine(0)
-                        SplitSplitLine = SplitLine2.Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
-                        If SplitSplitLine.Length = 0 Then
+                    For Each MtlLine In mtllines
+                        SplitMtlLine = MtlLine.Split("#")
+                        MtlLine = SplitMtlLine(0)
+                        SplitMtlLine = MtlLine.Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+                        If SplitMtlLine.Length = 0 Then
                             Continue For
                         End If
 
-                        Select Case SplitSplitLine(0).ToLowerInvariant
+                        Select Case SplitMtlLine(0).ToLowerInvariant
                             Case "newmtl"
                                 newMATE = New MATERIAL
-                                newMATE.name = SplitSplitLine(1)
+                                newMATE.name = SplitMtlLine(1)
                                 AttachStuff.Material.Add(newMATE)
 
                             Case "kd"
@@ -77,14 +73,14 @@ Public Module Module1
                                 ' 1 0.5 0 gives 255<<16 | 128<<8 | 0 = &HFF8000, since Math.Round
                                 ' rounds 127.5 to the even value. A Kd line before any newmtl
                                 ' makes Item(-1) throw.
-                                AttachStuff.Material.Item(AttachStuff.Material.Count - 1).Diffuse = (Math.Round(Single.Parse(SplitSplitLine(1), Globalization.CultureInfo.InvariantCulture) * 255) << 16) Or _
-                                           (Math.Round(Single.Parse(SplitSplitLine(2), Globalization.CultureInfo.InvariantCulture) * 255) << 8) Or _
-                                            Math.Round(Single.Parse(SplitSplitLine(3), Globalization.CultureInfo.InvariantCulture) * 255)
+                                AttachStuff.Material.Item(AttachStuff.Material.Count - 1).Diffuse = (Math.Round(Single.Parse(SplitMtlLine(1), Globalization.CultureInfo.InvariantCulture) * 255) << 16) Or _
+                                           (Math.Round(Single.Parse(SplitMtlLine(2), Globalization.CultureInfo.InvariantCulture) * 255) << 8) Or _
+                                            Math.Round(Single.Parse(SplitMtlLine(3), Globalization.CultureInfo.InvariantCulture) * 255)
 
                             Case "ks"
-                                AttachStuff.Material.Item(AttachStuff.Material.Count - 1).Specular = (Math.Round(Single.Parse(SplitSplitLine(1), Globalization.CultureInfo.InvariantCulture) * 255) << 16) Or _
-                                           (Math.Round(Single.Parse(SplitSplitLine(2), Globalization.CultureInfo.InvariantCulture) * 255) << 8) Or _
-                                            Math.Round(Single.Parse(SplitSplitLine(3), Globalization.CultureInfo.InvariantCulture) * 255)
+                                AttachStuff.Material.Item(AttachStuff.Material.Count - 1).Specular = (Math.Round(Single.Parse(SplitMtlLine(1), Globalization.CultureInfo.InvariantCulture) * 255) << 16) Or _
+                                           (Math.Round(Single.Parse(SplitMtlLine(2), Globalization.CultureInfo.InvariantCulture) * 255) << 8) Or _
+                                            Math.Round(Single.Parse(SplitMtlLine(3), Globalization.CultureInfo.InvariantCulture) * 255)
 
                         End Select
 
