@@ -106,7 +106,7 @@ Public Class Form1
         Treeview.TreeView1.ExpandAll()
         levelloaded = True
         Form3.UpdateControls()
-        Form3.UpdateControls2()
+        Form3.UpdateAnimControls()
         SEGEdit.UpdateControls()
 
         Dim extent As Single = 0
@@ -189,7 +189,7 @@ Public Class Form1
         If anim Is Nothing Then Exit Sub
         ' Wraps within 0 to framecount - 1; a step back adds framecount - 1.
         animframe = (animframe + If(sender Is NextFrameToolStripMenuItem, 1, anim.framecount - 1)) Mod anim.framecount
-        Form3.UpdateControls2()
+        Form3.UpdateAnimControls()
         Invalidate()
     End Sub
 

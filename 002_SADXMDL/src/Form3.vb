@@ -32,7 +32,7 @@ Public Class Form3
             End If
         End With
     End Sub
-    Friend Sub UpdateControls2()
+    Friend Sub UpdateAnimControls()
         With Form1
             If Not .anim Is Nothing Then
                 AnimAddr.Text = Hex(.anim.origaddress)

@@ -4,7 +4,7 @@ Public Class Treeview
         ' Index into Form1.treenodes; the tree's nodes must be the objects stored there.
         Form1.selected = Form1.treenodes.IndexOf(e.Node)
         Form3.UpdateControls()
-        Form3.UpdateControls2()
+        Form3.UpdateAnimControls()
         SEGEdit.UpdateControls()
         Form1.Invalidate()
     End Sub
