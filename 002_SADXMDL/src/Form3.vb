@@ -39,20 +39,21 @@ Public Class Form3
                 FrameCount.Text = FormatNumber(.anim.framecount, 0, , , TriState.True)
                 ' Each track is checked on its own, since a part may have only some of them; a
                 ' noanimate part has none.
-                If Not .AnimData(.selected)?.Position Is Nothing Then
+                Dim data As Animation.ModelData = .AnimData(.selected)
+                If Not data?.Position Is Nothing Then
                     ' Each address is for the key at the current animation frame, so animframe
                     ' must be a valid index into that track.
-                    PosAddr.Text = Hex(.AnimData(.selected).Position.Position(.animframe).origaddress)
+                    PosAddr.Text = Hex(data.Position.Position(.animframe).origaddress)
                 Else
                     PosAddr.Text = 0
                 End If
-                If Not .AnimData(.selected)?.Rotation Is Nothing Then
-                    RotAddr.Text = Hex(.AnimData(.selected).Rotation.Rotation(.animframe).origaddress)
+                If Not data?.Rotation Is Nothing Then
+                    RotAddr.Text = Hex(data.Rotation.Rotation(.animframe).origaddress)
                 Else
                     RotAddr.Text = 0
                 End If
-                If Not .AnimData(.selected)?.Scale Is Nothing Then
-                    SclAddr.Text = Hex(.AnimData(.selected).Scale.Position(.animframe).origaddress)
+                If Not data?.Scale Is Nothing Then
+                    SclAddr.Text = Hex(data.Scale.Position(.animframe).origaddress)
                 Else
                     SclAddr.Text = 0
                 End If
